@@ -13,6 +13,14 @@ Friend NotInheritable Class Settings
             Return defaultInstance
         End Get
     End Property
+
+    <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+     Global.System.Configuration.DefaultSettingValueAttribute("Host=localhost;Username=samplebrowse;Password=samplebrowse;Database=postgres")> _
+    Public ReadOnly Property ConnectionString() As String
+        Get
+            Return CType(Me("ConnectionString"), String)
+        End Get
+    End Property
 End Class
 
 Namespace My
