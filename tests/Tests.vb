@@ -75,6 +75,7 @@ Module Tests
         End Sub)
         Run("New with Save inserts a customer and Delete removes it", Sub()
             Click("New")
+            Check(first.Text & last.Text = "", "not blank")
             first.Text = "Zed"
             last.Text = "Zebra"
             Click("Save")
