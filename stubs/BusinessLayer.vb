@@ -49,7 +49,7 @@ Namespace MicroFour.StrataFrame.Business
 
         Public Sub Add()
             Source.AddNew()
-            Source.MoveLast()
+            Source.MoveLast() ' Mono's AddNew leaves the position where it was
         End Sub
 
         Public Sub Save()
